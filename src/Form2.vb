@@ -32,6 +32,8 @@ Public Class Form2
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            connection.Close()
         End Try
     End Sub
 

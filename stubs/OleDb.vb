@@ -23,6 +23,10 @@ Public Class OleDbConnection
             Throw New DirectoryNotFoundException("'" & carpeta & "' is not a valid path.")
         End If
     End Sub
+
+    ''' <summary>Holds nothing open to release: Fill opens and closes the file itself.</summary>
+    Public Sub Close()
+    End Sub
 End Class
 
 Public Class OleDbDataAdapter
